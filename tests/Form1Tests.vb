@@ -23,11 +23,12 @@ Public Class Form1Tests
     Private Function Execute(ByVal sql As String) As Integer
         form.dCon.Open()
         Dim reader As OleDbDataReader = New OleDbCommand With {.CommandText = sql, .Connection = form.dCon}.ExecuteReader()
-        Execute = 0
+        Dim rows As Integer = 0
         While reader.Read()
-            Execute += 1
+            rows += 1
         End While
         form.dCon.Close()
+        Return rows
     End Function
 
     Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))

@@ -9,7 +9,7 @@ Imports Mono.Data.Sqlite
 Namespace System.Data.OleDb
 
     Public Enum OleDbType
-        VarWChar = 202
+        VarWChar
     End Enum
 
     Public Class OleDbConnection
