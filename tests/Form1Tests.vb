@@ -40,7 +40,7 @@ Public Class Form1Tests
         Assert.True(condition())
     End Sub
 
-    ' Clicks a button, noting and closing each message box that the click shows.
+    ' Clicks a button, noting and closing each message box that the click shows (Mono's keeps its text in msgbox_text).
     Private Sub Click(ByVal button As Button)
         Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
