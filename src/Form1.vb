@@ -95,7 +95,8 @@ Public Class Form1
 
     'When the user clicks the click button, the current preview picture is kept as the captured image.
     Private Sub btnClick_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClick.Click
-        ' Keeps the last captured image
+        ' Keeps the last captured image, once one has arrived
+        If PictPreview.Image Is Nothing Then Exit Sub
         PictImage.Image = PictPreview.Image
         m_clicked = True
         Me.btnPreview.Text = "Done"
@@ -122,7 +123,12 @@ Public Class Form1
 
         dCon.Open()
         Me.comCheck.Parameters("UserName").Value = Me.txtuser.Text
-        dR = Me.comCheck.ExecuteReader()
+        Try
+            dR = Me.comCheck.ExecuteReader()
+        Catch ex As Exception
+            dCon.Close()
+            Throw
+        End Try
 
         If dR.Read() = True Then
             MessageBox.Show("The username already exists")
@@ -132,7 +138,10 @@ Public Class Form1
         dR.Close()
 
         Me.comAdd.Parameters("UserName").Value = Me.txtuser.Text
-        Me.comAdd.Parameters("Password").Value = Me.txtPass.Text
+        ' The password is kept as a random salt and its PBKDF2 hash, both in Base64
+        Using pbkdf2 As New System.Security.Cryptography.Rfc2898DeriveBytes(Me.txtPass.Text, 16, 100000, System.Security.Cryptography.HashAlgorithmName.SHA256)
+            Me.comAdd.Parameters("Password").Value = Convert.ToBase64String(pbkdf2.Salt) & ":" & Convert.ToBase64String(pbkdf2.GetBytes(16))
+        End Using
         Me.comAdd.Parameters("Image").Value = Me.txtuser.Text & ".jpg"
 
         Try
@@ -148,6 +157,7 @@ Public Class Form1
         img = Me.PictImage.Image
         imgObject = AltColorToGray(img)
         Me.Cursor = Cursors.WaitCursor
+        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(facePath))
         imgObject.Save(facePath, ImageFormat.Jpeg)
         Me.PictImage.Image = imgObject
 
@@ -203,8 +213,12 @@ Public Class Form1
         'destination rectangle, then source x, y, source width, source height and GraphicsUnit
 
 
-        x.DrawImage(sourceImage, New Rectangle(0, 0, sourceImage.Width, sourceImage.Height), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel, attributes)
-        x.Dispose()
+        Try
+            x.DrawImage(sourceImage, New Rectangle(0, 0, sourceImage.Width, sourceImage.Height), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel, attributes)
+        Finally
+            x.Dispose()
+            attributes.Dispose()
+        End Try
 
         Return labImage
     End Function

@@ -7,7 +7,7 @@ Public Class Form1Tests
     Private ReadOnly form As Form1
     Private ReadOnly messages As New List(Of String)
 
-    ' Each test runs in a new working folder with faces/ and users.db, as the README's start makes them.
+    ' Each test runs in a new working folder with users.db, as the README's start makes it, and an empty faces/.
     Public Sub New()
         Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         IO.Directory.CreateDirectory("faces")
@@ -98,6 +98,8 @@ Public Class Form1Tests
     <Fact>
     Public Sub ClickKeepsTheFrameAndDoneShowsIt()
         Click(form.btnPreview)
+        Click(form.btnClick)
+        Assert.Equal("Stop", form.btnPreview.Text)
         WaitFor(Function() form.PictPreview.Image IsNot Nothing)
         Click(form.btnClick)
         Dim kept As Image = form.PictImage.Image
@@ -115,10 +117,16 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub RegisterAddsTheUserAndSavesTheFaceInGrey()
+        IO.Directory.Delete("faces")
         CapturePicture("alice")
         Click(form.btnReg)
         Assert.Equal({"Done!"}, messages)
-        Assert.Equal(1, Execute("SELECT * FROM UserTab WHERE UserName = 'alice' AND [Password] = 'secret' AND [Image] = 'alice.jpg'"))
+        Assert.Equal(1, Execute("SELECT * FROM UserTab WHERE UserName = 'alice' AND [Image] = 'alice.jpg'"))
+        Dim sqlite As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sqlite3", "users.db ""SELECT [Password] FROM UserTab""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim stored As String() = sqlite.StandardOutput.ReadToEnd().Trim().Split(":"c)
+        Using pbkdf2 As New Security.Cryptography.Rfc2898DeriveBytes("secret", Convert.FromBase64String(stored(0)), 100000, Security.Cryptography.HashAlgorithmName.SHA256)
+            Assert.Equal(stored(1), Convert.ToBase64String(pbkdf2.GetBytes(16)))
+        End Using
         Using face As New Bitmap("faces/alice.jpg")
             Dim pixel As Color = face.GetPixel(10, 10)
             Assert.InRange(pixel.B - pixel.R, -3, 3)
