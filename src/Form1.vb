@@ -192,11 +192,10 @@ Public Class Form1
         Return fullPath
     End Function
 
-    Private Function AltColorToGray(ByVal i As Image) As Bitmap
+    Private Function AltColorToGray(ByVal sourceImage As Image) As Bitmap
 
-        Dim sourceImage As Image = i
-        Dim labImage As New System.Drawing.Bitmap(sourceImage.Width, sourceImage.Height)
-        Dim x As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(labImage)
+        Dim grayImage As New System.Drawing.Bitmap(sourceImage.Width, sourceImage.Height)
+        Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(grayImage)
 
         ' the grayscale or greyscale color matrix
         Dim array As Single()() = New Single(4)() {New Single() {0.3F, 0.3F, 0.3F, 0, 0}, _
@@ -214,13 +213,13 @@ Public Class Form1
 
 
         Try
-            x.DrawImage(sourceImage, New Rectangle(0, 0, sourceImage.Width, sourceImage.Height), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel, attributes)
+            g.DrawImage(sourceImage, New Rectangle(0, 0, sourceImage.Width, sourceImage.Height), 0, 0, sourceImage.Width, sourceImage.Height, GraphicsUnit.Pixel, attributes)
         Finally
-            x.Dispose()
+            g.Dispose()
             attributes.Dispose()
         End Try
 
-        Return labImage
+        Return grayImage
     End Function
 
 End Class
