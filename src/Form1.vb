@@ -110,7 +110,6 @@ Public Class Form1
     End Sub
 
     Private Sub btnReg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReg.Click
-        Dim img As Image
         Dim dR As System.Data.OleDb.OleDbDataReader
         Dim imgObject As Bitmap
         Dim facePath As String
@@ -154,8 +153,7 @@ Public Class Form1
 
         dCon.Close()
 
-        img = Me.PictImage.Image
-        imgObject = AltColorToGray(img)
+        imgObject = AltColorToGray(Me.PictImage.Image)
         Me.Cursor = Cursors.WaitCursor
         System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(facePath))
         imgObject.Save(facePath, ImageFormat.Jpeg)
